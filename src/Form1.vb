@@ -59,7 +59,7 @@ Friend Class Form1
 			
 			Text1.Text = CStr(Fifo_Count1)
 			' Only full blocks of 10000 are read; fewer unread values wait in the Fifo.
-			If Fifo_Count1 > 10000 Then
+			If Fifo_Count1 >= 10000 Then
 				AxADwin1.GetFifo_Long(No:=1, Var_l:=Data_Long1(1), Count:=10000)
 				If errorcheck = True Then GoTo Err
 				List1.Items.Clear()
