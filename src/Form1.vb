@@ -34,7 +34,7 @@ Friend Class Form1
 		Dim ii As Short
 		
 		StartBtn.Enabled = False
-		StopBtN.Enabled = True
+		StopBtn.Enabled = True
 		
 		Label1.Text = ""
 		AxADwin1.Boot("C:\ADwin\ADwin11.btl")
