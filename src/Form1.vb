@@ -18,12 +18,7 @@ Friend Class Form1
 	End Sub
 	
 	Private Sub Form1_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-		' This local shadows the Cancel field.
-		Dim Cancel As Boolean = eventArgs.Cancel
-		Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
-
 		StopBtn_Click(StopBtn, New System.EventArgs())
-		eventArgs.Cancel = Cancel
 	End Sub
 	
 	Private Sub StartBtn_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles StartBtn.Click
